@@ -1,0 +1,8 @@
+using System.Diagnostics;
+using Microsoft.VisualBasic;
+
+[DebuggerNonUserCode]
+[HideModuleName]
+internal static partial class LockerModule
+{
+}

@@ -1,0 +1,593 @@
+namespace ___codefort {
+    using System;
+    using System.ComponentModel;
+    using System.Diagnostics;
+    using System.Drawing;
+    using System.Runtime.CompilerServices;
+    using System.Windows.Forms;
+    using Microsoft.VisualBasic;
+    using Microsoft.VisualBasic.CompilerServices;
+    
+    [DesignerGenerated()]
+    public sealed class MainForm2 : System.Windows.Forms.Form {
+        
+        private IContainer components;
+                
+        [AccessedThroughProperty("LanguageComboBox")]
+        private System.Windows.Forms.ComboBox _LanguageComboBox;
+        
+        [AccessedThroughProperty("HideCheckBox")]
+        private System.Windows.Forms.CheckBox _HideCheckBox;
+        
+        [AccessedThroughProperty("SubtitleLabel")]
+        private System.Windows.Forms.Label _SubtitleLabel;
+        
+        [AccessedThroughProperty("UpdateButton")]
+        private System.Windows.Forms.Button _UpdateButton;
+        
+        [AccessedThroughProperty("IdleCheckBox")]
+        private System.Windows.Forms.CheckBox _IdleCheckBox;
+        
+        [AccessedThroughProperty("MenuPanel")]
+        private System.Windows.Forms.Panel _MenuPanel;
+        
+        [AccessedThroughProperty("LogoPictureBox")]
+        private System.Windows.Forms.PictureBox _LogoPictureBox;
+        
+        [AccessedThroughProperty("CloseButton")]
+        private System.Windows.Forms.Button _CloseButton;
+
+        [AccessedThroughProperty("AppTitleLabel")]
+        private System.Windows.Forms.Label _AppTitleLabel;
+        
+        [AccessedThroughProperty("AboutButton")]
+        private System.Windows.Forms.Button _AboutButton;
+        
+        private bool _dragging;
+
+        private int _offsetX;
+
+        private int _offsetY;
+
+        public MainForm2() {
+            base.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.MainForm2_FormClosing);
+            base.Load += new System.EventHandler(this.MainForm2_Load);
+            this.InitializeComponent();
+        }
+
+		[DebuggerNonUserCode()]
+        protected override void Dispose(bool disposing) {
+            try {
+                if ((disposing && (this.components != null))) {
+                    this.components.Dispose();
+                }
+            }
+            finally {
+                base.Dispose(disposing);
+            }
+        }
+
+        [DebuggerStepThrough()]
+        private void InitializeComponent() {
+            System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(MainForm2));
+            this.IdleCheckBox = new System.Windows.Forms.CheckBox();
+            this.UpdateButton = new System.Windows.Forms.Button();
+            this.SubtitleLabel = new System.Windows.Forms.Label();
+            this.HideCheckBox = new System.Windows.Forms.CheckBox();
+            this.LanguageComboBox = new System.Windows.Forms.ComboBox();
+            this.MenuPanel = new System.Windows.Forms.Panel();
+            this.LogoPictureBox = new System.Windows.Forms.PictureBox();
+            this.CloseButton = new System.Windows.Forms.Button();
+            this.AppTitleLabel = new System.Windows.Forms.Label();
+            this.AboutButton = new System.Windows.Forms.Button();
+            this.MenuPanel.SuspendLayout();
+            ((System.ComponentModel.ISupportInitialize)(this.LogoPictureBox)).BeginInit();
+            this.SuspendLayout();
+            // 
+            // IdleCheckBox
+            // 
+            this.IdleCheckBox.AutoSize = true;
+            this.IdleCheckBox.BackColor = System.Drawing.Color.Transparent;
+            this.IdleCheckBox.Font = new System.Drawing.Font(StringDecoder.Decode("rV\\MPLPYK\u001Fl^QL\u001FlZMVY"), 14.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+            this.IdleCheckBox.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.IdleCheckBox.Location = new System.Drawing.Point(12, 162);
+            this.IdleCheckBox.Name = StringDecoder.Decode("|WZ\\T}PG\r");
+            this.IdleCheckBox.Size = new System.Drawing.Size(240, 28);
+            this.IdleCheckBox.TabIndex = 8;
+            this.IdleCheckBox.Text = StringDecoder.Decode("|SPLZ\u001FOMPXM^R\u001FHWZQ\u001FV[SZ");
+            this.IdleCheckBox.UseVisualStyleBackColor = false;
+            // 
+            // UpdateButton
+            // 
+            this.UpdateButton.BackColor = System.Drawing.Color.Transparent;
+            this.UpdateButton.FlatAppearance.BorderColor = System.Drawing.Color.WhiteSmoke;
+            this.UpdateButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.Black;
+            this.UpdateButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Gray;
+            this.UpdateButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
+            this.UpdateButton.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.UpdateButton.Location = new System.Drawing.Point(12, 242);
+            this.UpdateButton.Name = StringDecoder.Decode("}JKKPQ\u000E");
+            this.UpdateButton.Size = new System.Drawing.Size(268, 23);
+            this.UpdateButton.TabIndex = 7;
+            this.UpdateButton.Text = StringDecoder.Decode("|WZ\\T\u001FYPM\u001FjO[^KZL");
+            this.UpdateButton.UseVisualStyleBackColor = false;
+            // 
+            // SubtitleLabel
+            // 
+            this.SubtitleLabel.AutoSize = true;
+            this.SubtitleLabel.BackColor = System.Drawing.Color.Transparent;
+            this.SubtitleLabel.Font = new System.Drawing.Font(StringDecoder.Decode("rV\\MPLPYK\u001Fl^QL\u001FlZMVY"), 14.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+            this.SubtitleLabel.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.SubtitleLabel.Location = new System.Drawing.Point(95, 55);
+            this.SubtitleLabel.Name = StringDecoder.Decode("s^]ZS\n");
+            this.SubtitleLabel.Size = new System.Drawing.Size(95, 24);
+            this.SubtitleLabel.TabIndex = 6;
+            this.SubtitleLabel.Text = StringDecoder.Decode("s^QXJ^XZ");
+            // 
+            // HideCheckBox
+            // 
+            this.HideCheckBox.AutoSize = true;
+            this.HideCheckBox.BackColor = System.Drawing.Color.Transparent;
+            this.HideCheckBox.Font = new System.Drawing.Font(StringDecoder.Decode("rV\\MPLPYK\u001Fl^QL\u001FlZMVY"), 14.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+            this.HideCheckBox.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.HideCheckBox.Location = new System.Drawing.Point(12, 128);
+            this.HideCheckBox.Name = StringDecoder.Decode("|WZ\\T}PG\u000E");
+            this.HideCheckBox.Size = new System.Drawing.Size(167, 28);
+            this.HideCheckBox.TabIndex = 5;
+            this.HideCheckBox.Text = StringDecoder.Decode("wV[Z\u001FYVSZL\u0010YPS[ZML");
+            this.HideCheckBox.UseVisualStyleBackColor = false;
+            // 
+            // LanguageComboBox
+            // 
+            this.LanguageComboBox.FormattingEnabled = true;
+            this.LanguageComboBox.Items.AddRange(new object[] {
+            StringDecoder.Decode(""),
+            StringDecoder.Decode("oPMKJXJü\u0095L"),
+            StringDecoder.Decode(""),
+            StringDecoder.Decode("zLO^ü\u008EPS"),
+            StringDecoder.Decode("vK^SV^QP"),
+            StringDecoder.Decode("{ZJKL\\W")});
+            this.LanguageComboBox.Location = new System.Drawing.Point(12, 82);
+            this.LanguageComboBox.Name = StringDecoder.Decode("|PR]P}PG\u000E");
+            this.LanguageComboBox.Size = new System.Drawing.Size(268, 21);
+            this.LanguageComboBox.TabIndex = 1;
+            // 
+            // MenuPanel
+            // 
+            this.MenuPanel.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(52)))), ((int)(((byte)(52)))), ((int)(((byte)(52)))));
+            this.MenuPanel.Controls.Add(this.LogoPictureBox);
+            this.MenuPanel.Controls.Add(this.CloseButton);
+            this.MenuPanel.Controls.Add(this.AppTitleLabel);
+            this.MenuPanel.Dock = System.Windows.Forms.DockStyle.Top;
+            this.MenuPanel.Location = new System.Drawing.Point(0, 0);
+            this.MenuPanel.Name = StringDecoder.Decode("yPMRrZQJ");
+            this.MenuPanel.Size = new System.Drawing.Size(292, 52);
+            this.MenuPanel.TabIndex = 31;
+            // 
+            // LogoPictureBox
+            // 
+            this.LogoPictureBox.Image = ((System.Drawing.Image)(resources.GetObject(StringDecoder.Decode("oV\\KJMZ}PG\r\u0011vR^XZ"))));
+            this.LogoPictureBox.Location = new System.Drawing.Point(12, 6);
+            this.LogoPictureBox.Name = StringDecoder.Decode("oV\\KJMZ}PG\r");
+            this.LogoPictureBox.Size = new System.Drawing.Size(37, 36);
+            this.LogoPictureBox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
+            this.LogoPictureBox.TabIndex = 6;
+            this.LogoPictureBox.TabStop = false;
+            // 
+            // CloseButton
+            // 
+            this.CloseButton.FlatAppearance.BorderSize = 0;
+            this.CloseButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.Lime;
+            this.CloseButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Gray;
+            this.CloseButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
+            this.CloseButton.Font = new System.Drawing.Font(StringDecoder.Decode("hZ][VQXL"), 11.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(2)));
+            this.CloseButton.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.CloseButton.Location = new System.Drawing.Point(246, 6);
+            this.CloseButton.Name = StringDecoder.Decode("}JKKPQ\u000B");
+            this.CloseButton.Size = new System.Drawing.Size(43, 36);
+            this.CloseButton.TabIndex = 73;
+            this.CloseButton.Text = StringDecoder.Decode("M");
+            this.CloseButton.UseVisualStyleBackColor = true;
+            // 
+            // AppTitleLabel
+            // 
+            this.AppTitleLabel.AutoSize = true;
+            this.AppTitleLabel.Font = new System.Drawing.Font(StringDecoder.Decode("~MV^S"), 14.25F, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+            this.AppTitleLabel.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.AppTitleLabel.Location = new System.Drawing.Point(57, 15);
+            this.AppTitleLabel.Name = StringDecoder.Decode("~OOkVKSZ");
+            this.AppTitleLabel.Size = new System.Drawing.Size(126, 22);
+            this.AppTitleLabel.TabIndex = 2;
+            this.AppTitleLabel.Text = StringDecoder.Decode("kWZ\u001Fo^[SP\\T");
+            // 
+            // AboutButton
+            // 
+            this.AboutButton.BackColor = System.Drawing.Color.Transparent;
+            this.AboutButton.FlatAppearance.BorderColor = System.Drawing.Color.WhiteSmoke;
+            this.AboutButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.Black;
+            this.AboutButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Gray;
+            this.AboutButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
+            this.AboutButton.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.AboutButton.Location = new System.Drawing.Point(12, 213);
+            this.AboutButton.Name = StringDecoder.Decode("}JKKPQ\r");
+            this.AboutButton.Size = new System.Drawing.Size(268, 23);
+            this.AboutButton.TabIndex = 32;
+            this.AboutButton.Text = StringDecoder.Decode("|W^QXZ\u001Fo^LLHPM[");
+            this.AboutButton.UseVisualStyleBackColor = false;
+            // 
+            // MainForm2
+            // 
+            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+            this.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(41)))), ((int)(((byte)(41)))), ((int)(((byte)(41)))));
+            this.ClientSize = new System.Drawing.Size(292, 280);
+            this.Controls.Add(this.AboutButton);
+            this.Controls.Add(this.SubtitleLabel);
+            this.Controls.Add(this.IdleCheckBox);
+            this.Controls.Add(this.LanguageComboBox);
+            this.Controls.Add(this.UpdateButton);
+            this.Controls.Add(this.MenuPanel);
+            this.Controls.Add(this.HideCheckBox);
+            this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
+            this.Icon = ((System.Drawing.Icon)(resources.GetObject(StringDecoder.Decode("\u001BKWVL\u0011v\\PQ"))));
+            this.MaximizeBox = false;
+            this.MinimizeBox = false;
+            this.Name = StringDecoder.Decode("");
+            this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
+            this.Text = StringDecoder.Decode("");
+            this.TopMost = true;
+            this.MenuPanel.ResumeLayout(false);
+            this.MenuPanel.PerformLayout();
+            ((System.ComponentModel.ISupportInitialize)(this.LogoPictureBox)).EndInit();
+            this.ResumeLayout(false);
+            this.PerformLayout();
+        }
+        
+        internal System.Windows.Forms.ComboBox LanguageComboBox {
+            get {
+                return this._LanguageComboBox;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                System.EventHandler inn = new System.EventHandler(this.LanguageComboBox_SelectedIndexChanged);
+                if ((this._LanguageComboBox != null)) {
+                    this._LanguageComboBox.SelectedIndexChanged -= inn;
+                }
+                this._LanguageComboBox = value;
+                if ((this._LanguageComboBox != null)) {
+                    this._LanguageComboBox.SelectedIndexChanged += inn;
+                }
+            }
+        }
+
+        internal System.Windows.Forms.CheckBox HideCheckBox {
+            get {
+                return this._HideCheckBox;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                System.EventHandler inn = new System.EventHandler(this.HideCheckBox_CheckedChanged);
+                if ((this._HideCheckBox != null)) {
+                    this._HideCheckBox.CheckedChanged -= inn;
+                }
+                this._HideCheckBox = value;
+                if ((this._HideCheckBox != null)) {
+                    this._HideCheckBox.CheckedChanged += inn;
+                }
+            }
+        }
+
+        internal System.Windows.Forms.Label SubtitleLabel {
+            get {
+                return this._SubtitleLabel;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                this._SubtitleLabel = value;
+            }
+        }
+        
+        internal System.Windows.Forms.Button UpdateButton {
+            get {
+                return this._UpdateButton;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                System.EventHandler inn = new System.EventHandler(this.UpdateButton_Click);
+                if ((this._UpdateButton != null)) {
+                    this._UpdateButton.Click -= inn;
+                }
+                this._UpdateButton = value;
+                if ((this._UpdateButton != null)) {
+                    this._UpdateButton.Click += inn;
+                }
+            }
+        }
+
+        internal System.Windows.Forms.CheckBox IdleCheckBox {
+            get {
+                return this._IdleCheckBox;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                System.EventHandler inn = new System.EventHandler(this.IdleCheckBox_CheckedChanged);
+                if ((this._IdleCheckBox != null)) {
+                    this._IdleCheckBox.CheckedChanged -= inn;
+                }
+                this._IdleCheckBox = value;
+                if ((this._IdleCheckBox != null)) {
+                    this._IdleCheckBox.CheckedChanged += inn;
+                }
+            }
+        }
+        
+        internal System.Windows.Forms.Panel MenuPanel {
+            get {
+                return this._MenuPanel;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                System.Windows.Forms.MouseEventHandler mouseEventHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseDown);
+                System.Windows.Forms.MouseEventHandler mouseEventHandler1 = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseUp);
+                System.Windows.Forms.MouseEventHandler mouseEventHandler2 = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseMove);
+                if ((this._MenuPanel != null)) {
+                    this._MenuPanel.MouseDown -= mouseEventHandler;
+                    this._MenuPanel.MouseUp -= mouseEventHandler1;
+                    this._MenuPanel.MouseMove -= mouseEventHandler2;
+                }
+                this._MenuPanel = value;
+                if ((this._MenuPanel != null)) {
+                    this._MenuPanel.MouseDown += mouseEventHandler;
+                    this._MenuPanel.MouseUp += mouseEventHandler1;
+                    this._MenuPanel.MouseMove += mouseEventHandler2;
+                }
+            }
+        }
+        
+        internal System.Windows.Forms.PictureBox LogoPictureBox {
+            get {
+                return this._LogoPictureBox;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                this._LogoPictureBox = value;
+            }
+        }
+        
+        internal System.Windows.Forms.Button CloseButton {
+            get {
+                return this._CloseButton;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                System.EventHandler inn = new System.EventHandler(this.CloseButton_Click);
+                if ((this._CloseButton != null)) {
+                    this._CloseButton.Click -= inn;
+                }
+                this._CloseButton = value;
+                if ((this._CloseButton != null)) {
+                    this._CloseButton.Click += inn;
+                }
+            }
+        }
+        
+        internal System.Windows.Forms.Label AppTitleLabel {
+            get {
+                return this._AppTitleLabel;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                this._AppTitleLabel = value;
+            }
+        }
+        
+        internal System.Windows.Forms.Button AboutButton {
+            get {
+                return this._AboutButton;
+            }
+            [MethodImpl(MethodImplOptions.Synchronized)]
+            set {
+                System.EventHandler inn = new System.EventHandler(this.AboutButton_Click);
+                if ((this._AboutButton != null)) {
+                    this._AboutButton.Click -= inn;
+                }
+                this._AboutButton = value;
+                if ((this._AboutButton != null)) {
+                    this._AboutButton.Click += inn;
+                }
+            }
+        }
+
+        // Event Content
+        private void MenuPanel_MouseDown(object o, System.Windows.Forms.MouseEventArgs s) {
+            this._dragging = true;
+            this._offsetX = (System.Windows.Forms.Cursor.Position.X - this.Left);
+            this._offsetY = (System.Windows.Forms.Cursor.Position.Y - this.Top);
+        }
+
+        private void MenuPanel_MouseMove(object o, System.Windows.Forms.MouseEventArgs s) {
+            if (this._dragging) {
+                this.Top = (System.Windows.Forms.Cursor.Position.Y - this._offsetY);
+                this.Left = (System.Windows.Forms.Cursor.Position.X - this._offsetX);
+            }
+        }
+
+        private void MenuPanel_MouseUp(object o, System.Windows.Forms.MouseEventArgs s) {
+            this._dragging = false;
+        }
+
+        private void MainForm2_FormClosing(object o, System.Windows.Forms.FormClosingEventArgs s) {
+            AppForms.FormHolder.MainForm.StateLabel.Text = StringDecoder.Decode("\u000E");
+            AppForms.FormHolder.MainForm.IdleTimer.Stop();
+        }
+
+        private void MainForm2_Load(object o, System.EventArgs s) {
+            if (LockerModule.Preferences.hide) {
+                this.HideCheckBox.Checked = true;
+            }
+            else {
+                if ((LockerModule.Preferences.hide == false)) {
+                    this.HideCheckBox.Checked = false;
+                }
+            }
+            if (LockerModule.Preferences.idle) {
+                this.IdleCheckBox.Checked = true;
+            }
+            else {
+                if ((LockerModule.Preferences.idle == false)) {
+                    this.IdleCheckBox.Checked = false;
+                }
+            }
+            if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZQ"), false) == 0)) {
+                this.LanguageComboBox.Text = StringDecoder.Decode("");
+            }
+            else {
+                if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("OK"), false) == 0)) {
+                    this.LanguageComboBox.Text = StringDecoder.Decode("oPMKJXJü\u0095L");
+                }
+                else {
+                    if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("YM"), false) == 0)) {
+                        this.LanguageComboBox.Text = StringDecoder.Decode("");
+                    }
+                    else {
+                        if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZL"), false) == 0)) {
+                            this.LanguageComboBox.Text = StringDecoder.Decode("zLO^ü\u008EPS");
+                        }
+                        else {
+                            if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("VK"), false) == 0)) {
+                                this.LanguageComboBox.Text = StringDecoder.Decode("vK^SV^QP");
+                            }
+                            else {
+                                if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("XZM"), false) == 0)) {
+                                    this.LanguageComboBox.Text = StringDecoder.Decode("{ZJKL\\W");
+                                }
+                            }
+                        }
+                    }
+                }
+            }
+        }
+
+        private void LanguageComboBox_SelectedIndexChanged(object o, System.EventArgs s) {
+            if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode(""), false) == 0)) {
+                LockerModule.Preferences.lan = StringDecoder.Decode("YM");
+                Updater.UpdateTexts();
+            }
+            else {
+                if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("zLO^ü\u008EPS"), false) == 0)) {
+                    LockerModule.Preferences.lan = StringDecoder.Decode("ZL");
+                    Updater.UpdateTexts();
+                }
+                else {
+                    if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode(""), false) == 0)) {
+                        LockerModule.Preferences.lan = StringDecoder.Decode("ZQ");
+                        Updater.UpdateTexts();
+                    }
+                    else {
+                        if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode(""), false) == 0)) {
+                            LockerModule.Preferences.lan = StringDecoder.Decode("YM");
+                            Updater.UpdateTexts();
+                        }
+                        else {
+                            if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("oPMKJXJü\u0095L"), false) == 0)) {
+                                LockerModule.Preferences.lan = StringDecoder.Decode("OK");
+                                Updater.UpdateTexts();
+                            }
+                            else {
+                                if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("vK^SV^QP"), false) == 0)) {
+                                    LockerModule.Preferences.lan = StringDecoder.Decode("VK");
+                                    Updater.UpdateTexts();
+                                }
+                                else {
+                                    if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("{ZJKL\\W"), false) == 0)) {
+                                        LockerModule.Preferences.lan = StringDecoder.Decode("XZM");
+                                        Updater.UpdateTexts();
+                                    }
+                                }
+                            }
+                        }
+                    }
+                }
+            }
+        }
+
+        private void HideCheckBox_CheckedChanged(object o, System.EventArgs s) {
+            if (this.HideCheckBox.Checked) {
+                LockerModule.Preferences.hide = true;
+            }
+            else {
+                if ((this.HideCheckBox.Checked == false)) {
+                    LockerModule.Preferences.hide = false;
+                }
+            }
+        }
+        
+        private void UpdateButton_Click(object o, System.EventArgs s) {
+            string list = null;
+            try {
+                System.Net.WebClient checker = new System.Net.WebClient();
+                list = checker.DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
+                if ((Operators.CompareString(System.Windows.Forms.Application.ProductVersion, list, false) == 0)) {
+                    if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZQ"), false) == 0)) {
+                        Interaction.MsgBox(StringDecoder.Decode("fPJ\u001FW^IZ\u001FKWZ\u001FS^KZLK\u001FIZMLVPQ\u001E"), MsgBoxStyle.Information, null);
+                    }
+                    else {
+                        if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("OK"), false) == 0)) {
+                            Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
+                        }
+                        else {
+                            if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("YM"), false) == 0)) {
+                                Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
+                            }
+                            else {
+                                if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZL"), false) == 0)) {
+                                    Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
+                                }
+                                else {
+                                    if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("VK"), false) == 0)) {
+                                        Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
+                                    }
+                                    else {
+                                        if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("XZM"), false) == 0)) {
+                                            Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
+                                        }
+                                    }
+                                }
+                            }
+                        }
+                    }
+                }
+                else {
+                    Interaction.MsgBox(StringDecoder.Decode("kWZMZ\u001FVL\u001F^\u001FQZH\u001FIZMLVPQ\u001E\u001F{P\u001FQPK\u001FYPMXZK\u001FKP\u001FJQSP\\T\u001F^SS\u001FYVSZL\u001F^Q[\u001FSP\\T\u001F^X^VQ\u001FHVKW\u001FKWZ\u001FQZH\u001FIZMLVPQ\u001E"), MsgBoxStyle.Information, null);
+                    System.Diagnostics.Process.Start(StringDecoder.Decode("WKKO\u0005\u0010\u0010RFLZ\\JMVKFHVQ\u0011\\PR\u0010KWZ\u0012O^[SP\\T\u0011WKRS"));
+                }
+            }
+            catch (System.Exception ex) {
+                ProjectData.SetProjectError(ex);
+                System.Exception exception = ex;
+                Interaction.MsgBox(exception.Message, MsgBoxStyle.Critical, null);
+                ProjectData.ClearProjectError();
+            }
+        }
+
+        private void IdleCheckBox_CheckedChanged(object o, System.EventArgs s) {
+            if (this.IdleCheckBox.Checked) {
+                LockerModule.Preferences.idle = true;
+            }
+            else {
+                if ((this.IdleCheckBox.Checked == false)) {
+                    LockerModule.Preferences.idle = false;
+                    AppForms.FormHolder.MainForm.IdleTimer.Stop();
+                }
+            }
+        }
+        
+        private void CloseButton_Click(object o, System.EventArgs s) {
+            this.Close();
+        }
+
+        private void AboutButton_Click(object o, System.EventArgs s) {
+            AppForms.FormHolder.PasswordChangeForm.Show();
+        }
+    }
+}
