@@ -422,43 +422,43 @@ namespace ___codefort {
         }
 
         private void MainForm2_Load(object o, System.EventArgs s) {
-            if (LockerModule.Preferences.hide) {
+            if (LockerModule.Preferences.HideOnStart) {
                 this.HideCheckBox.Checked = true;
             }
             else {
-                if ((LockerModule.Preferences.hide == false)) {
+                if ((LockerModule.Preferences.HideOnStart == false)) {
                     this.HideCheckBox.Checked = false;
                 }
             }
-            if (LockerModule.Preferences.idle) {
+            if (LockerModule.Preferences.LockOnIdle) {
                 this.IdleCheckBox.Checked = true;
             }
             else {
-                if ((LockerModule.Preferences.idle == false)) {
+                if ((LockerModule.Preferences.LockOnIdle == false)) {
                     this.IdleCheckBox.Checked = false;
                 }
             }
-            if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZQ"), false) == 0)) {
+            if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("ZQ"), false) == 0)) {
                 this.LanguageComboBox.Text = StringDecoder.Decode("");
             }
             else {
-                if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("OK"), false) == 0)) {
+                if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("OK"), false) == 0)) {
                     this.LanguageComboBox.Text = StringDecoder.Decode("oPMKJXJü\u0095L");
                 }
                 else {
-                    if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("YM"), false) == 0)) {
+                    if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("YM"), false) == 0)) {
                         this.LanguageComboBox.Text = StringDecoder.Decode("");
                     }
                     else {
-                        if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZL"), false) == 0)) {
+                        if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("ZL"), false) == 0)) {
                             this.LanguageComboBox.Text = StringDecoder.Decode("zLO^ü\u008EPS");
                         }
                         else {
-                            if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("VK"), false) == 0)) {
+                            if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("VK"), false) == 0)) {
                                 this.LanguageComboBox.Text = StringDecoder.Decode("vK^SV^QP");
                             }
                             else {
-                                if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("XZM"), false) == 0)) {
+                                if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("XZM"), false) == 0)) {
                                     this.LanguageComboBox.Text = StringDecoder.Decode("{ZJKL\\W");
                                 }
                             }
@@ -470,37 +470,37 @@ namespace ___codefort {
 
         private void LanguageComboBox_SelectedIndexChanged(object o, System.EventArgs s) {
             if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode(""), false) == 0)) {
-                LockerModule.Preferences.lan = StringDecoder.Decode("YM");
+                LockerModule.Preferences.Language = StringDecoder.Decode("YM");
                 Updater.UpdateTexts();
             }
             else {
                 if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("zLO^ü\u008EPS"), false) == 0)) {
-                    LockerModule.Preferences.lan = StringDecoder.Decode("ZL");
+                    LockerModule.Preferences.Language = StringDecoder.Decode("ZL");
                     Updater.UpdateTexts();
                 }
                 else {
                     if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode(""), false) == 0)) {
-                        LockerModule.Preferences.lan = StringDecoder.Decode("ZQ");
+                        LockerModule.Preferences.Language = StringDecoder.Decode("ZQ");
                         Updater.UpdateTexts();
                     }
                     else {
                         if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode(""), false) == 0)) {
-                            LockerModule.Preferences.lan = StringDecoder.Decode("YM");
+                            LockerModule.Preferences.Language = StringDecoder.Decode("YM");
                             Updater.UpdateTexts();
                         }
                         else {
                             if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("oPMKJXJü\u0095L"), false) == 0)) {
-                                LockerModule.Preferences.lan = StringDecoder.Decode("OK");
+                                LockerModule.Preferences.Language = StringDecoder.Decode("OK");
                                 Updater.UpdateTexts();
                             }
                             else {
                                 if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("vK^SV^QP"), false) == 0)) {
-                                    LockerModule.Preferences.lan = StringDecoder.Decode("VK");
+                                    LockerModule.Preferences.Language = StringDecoder.Decode("VK");
                                     Updater.UpdateTexts();
                                 }
                                 else {
                                     if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode("{ZJKL\\W"), false) == 0)) {
-                                        LockerModule.Preferences.lan = StringDecoder.Decode("XZM");
+                                        LockerModule.Preferences.Language = StringDecoder.Decode("XZM");
                                         Updater.UpdateTexts();
                                     }
                                 }
@@ -513,11 +513,11 @@ namespace ___codefort {
 
         private void HideCheckBox_CheckedChanged(object o, System.EventArgs s) {
             if (this.HideCheckBox.Checked) {
-                LockerModule.Preferences.hide = true;
+                LockerModule.Preferences.HideOnStart = true;
             }
             else {
                 if ((this.HideCheckBox.Checked == false)) {
-                    LockerModule.Preferences.hide = false;
+                    LockerModule.Preferences.HideOnStart = false;
                 }
             }
         }
@@ -528,27 +528,27 @@ namespace ___codefort {
                 System.Net.WebClient checker = new System.Net.WebClient();
                 list = checker.DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
                 if ((Operators.CompareString(System.Windows.Forms.Application.ProductVersion, list, false) == 0)) {
-                    if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZQ"), false) == 0)) {
+                    if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("ZQ"), false) == 0)) {
                         Interaction.MsgBox(StringDecoder.Decode("fPJ\u001FW^IZ\u001FKWZ\u001FS^KZLK\u001FIZMLVPQ\u001E"), MsgBoxStyle.Information, null);
                     }
                     else {
-                        if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("OK"), false) == 0)) {
+                        if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("OK"), false) == 0)) {
                             Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
                         }
                         else {
-                            if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("YM"), false) == 0)) {
+                            if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("YM"), false) == 0)) {
                                 Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
                             }
                             else {
-                                if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("ZL"), false) == 0)) {
+                                if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("ZL"), false) == 0)) {
                                     Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
                                 }
                                 else {
-                                    if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("VK"), false) == 0)) {
+                                    if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("VK"), false) == 0)) {
                                         Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
                                     }
                                     else {
-                                        if ((Operators.CompareString(LockerModule.Preferences.lan, StringDecoder.Decode("XZM"), false) == 0)) {
+                                        if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("XZM"), false) == 0)) {
                                             Interaction.MsgBox(StringDecoder.Decode(""), MsgBoxStyle.Information, null);
                                         }
                                     }
@@ -572,11 +572,11 @@ namespace ___codefort {
 
         private void IdleCheckBox_CheckedChanged(object o, System.EventArgs s) {
             if (this.IdleCheckBox.Checked) {
-                LockerModule.Preferences.idle = true;
+                LockerModule.Preferences.LockOnIdle = true;
             }
             else {
                 if ((this.IdleCheckBox.Checked == false)) {
-                    LockerModule.Preferences.idle = false;
+                    LockerModule.Preferences.LockOnIdle = false;
                     AppForms.FormHolder.MainForm.IdleTimer.Stop();
                 }
             }

@@ -38,10 +38,10 @@ namespace The_Padlock.My {
         [global::System.Configuration.DefaultSettingValueAttribute("")]
         public string Password {
             get {
-                return ((string)(this[global::StringDecoder.Decode("O^LL")]));
+                return ((string)(this[nameof(Password)]));
             }
             set {
-                this[global::StringDecoder.Decode("O^LL")] = value;
+                this[nameof(Password)] = value;
             }
         }
         
@@ -50,10 +50,10 @@ namespace The_Padlock.My {
         [global::System.Configuration.DefaultSettingValueAttribute("True")]
         public bool first {
             get {
-                return ((bool)(this[global::StringDecoder.Decode("YVMLK")]));
+                return ((bool)(this[nameof(first)]));
             }
             set {
-                this[global::StringDecoder.Decode("YVMLK")] = value;
+                this[nameof(first)] = value;
             }
         }
         
@@ -63,10 +63,10 @@ namespace The_Padlock.My {
             "2001/XMLSchema-instance\" xmlns:xsd=\"http://www.w3.org/2001/XMLSchema\" />")]
         public global::System.Collections.Specialized.StringCollection locked {
             get {
-                return ((global::System.Collections.Specialized.StringCollection)(this[global::StringDecoder.Decode("SP\\TZ[")]));
+                return ((global::System.Collections.Specialized.StringCollection)(this[nameof(locked)]));
             }
             set {
-                this[global::StringDecoder.Decode("SP\\TZ[")] = value;
+                this[nameof(locked)] = value;
             }
         }
         
@@ -75,10 +75,10 @@ namespace The_Padlock.My {
         [global::System.Configuration.DefaultSettingValueAttribute("en")]
         public string Language {
             get {
-                return ((string)(this[global::StringDecoder.Decode("S^Q")]));
+                return ((string)(this[nameof(Language)]));
             }
             set {
-                this[global::StringDecoder.Decode("S^Q")] = value;
+                this[nameof(Language)] = value;
             }
         }
         
@@ -87,10 +87,10 @@ namespace The_Padlock.My {
         [global::System.Configuration.DefaultSettingValueAttribute("True")]
         public bool HideOnStart {
             get {
-                return ((bool)(this[global::StringDecoder.Decode("WV[Z")]));
+                return ((bool)(this[nameof(HideOnStart)]));
             }
             set {
-                this[global::StringDecoder.Decode("WV[Z")] = value;
+                this[nameof(HideOnStart)] = value;
             }
         }
         
@@ -99,10 +99,10 @@ namespace The_Padlock.My {
         [global::System.Configuration.DefaultSettingValueAttribute("True")]
         public bool LockOnIdle {
             get {
-                return ((bool)(this[global::StringDecoder.Decode("V[SZ")]));
+                return ((bool)(this[nameof(LockOnIdle)]));
             }
             set {
-                this[global::StringDecoder.Decode("V[SZ")] = value;
+                this[nameof(LockOnIdle)] = value;
             }
         }
         
@@ -111,10 +111,10 @@ namespace The_Padlock.My {
         [global::System.Configuration.DefaultSettingValueAttribute("True")]
         public bool popup {
             get {
-                return ((bool)(this[global::StringDecoder.Decode("OPOJO")]));
+                return ((bool)(this[nameof(popup)]));
             }
             set {
-                this[global::StringDecoder.Decode("OPOJO")] = value;
+                this[nameof(popup)] = value;
             }
         }
     }
