@@ -3,7 +3,7 @@ namespace The_Padlock.My {
     
     [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "11.0.0.0")]
-    internal sealed class MySettings : global::System.Configuration.ApplicationSettingsBase {
+    internal sealed partial class MySettings : global::System.Configuration.ApplicationSettingsBase {
         
         private static bool addedHandler;
         
