@@ -1,11 +1,12 @@
 ''' <summary>
-''' The program's start: hands changelang to the C# windows, puts the saved language's captions on
-''' them once and runs the application.
+''' The program's start: puts the saved language's captions on the windows once, hands changelang
+''' to the C# windows for those made anew, and runs the application. Applied before it is handed
+''' over, changelang makes the five windows without running again for each of them.
 ''' </summary>
 Module Program
     Sub Main(args As String())
-        Updater.UpdateTexts = AddressOf The_Padlock.changelang
         The_Padlock.changelang()
+        Updater.UpdateTexts = AddressOf The_Padlock.changelang
         AppHost.Application.Run(args)
     End Sub
 End Module

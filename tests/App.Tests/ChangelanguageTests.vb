@@ -1,10 +1,10 @@
 Public Class ChangelanguageTests
     <Fact>
     Public Sub ChangelangPutsTheSavedLanguageOnEveryWindowAndOnOnesMadeAnew()
-        ' As the start does: changelang is handed to the C# windows, then applied once.
-        Updater.UpdateTexts = AddressOf The_Padlock.changelang
+        ' As the start does: changelang is applied once, then handed to the C# windows.
         LockerModule.Preferences.Language = "pt"
         The_Padlock.changelang()
+        Updater.UpdateTexts = AddressOf The_Padlock.changelang
 
         Assert.Equal("Arraste ficheiro/pasta para a area acima", AppForms.FormHolder.MainForm.Label1.Text)
         Assert.Equal("Palavra-passe", AppForms.FormHolder.LockForm.PromptLabel.Text)
