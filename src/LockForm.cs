@@ -196,7 +196,12 @@ public sealed class LockForm : Form
         SHA512CryptoServiceProvider sha = new SHA512CryptoServiceProvider();
         data = sha.ComputeHash(t.GetBytes(PasswordBox.Text));
         h = Convert.ToBase64String(data);
+        // A password stored by an earlier version as a bare SHA-512 digest is stored again, salted and stretched.
         if (Operators.CompareString(h, LockerModule.Preferences.Password, false) == 0)
+        {
+            LockerModule.Preferences.Password = LockerModule.HashPassword(PasswordBox.Text);
+        }
+        if (LockerModule.PasswordMatches(PasswordBox.Text))
         {
             AppForms.FormHolder.MainForm.Show();
             this.Close();

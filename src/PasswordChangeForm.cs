@@ -254,7 +254,7 @@ public sealed class PasswordChangeForm : Form
 
     private void Button3_Click(object sender, EventArgs e)
     {
-        if (Operators.CompareString(LockerModule.HashPassword(CurrentBox.Text), LockerModule.Preferences.Password, false) == 0
+        if (LockerModule.PasswordMatches(CurrentBox.Text)
             && NewBox.Text.Length > 0 && Operators.CompareString(NewBox.Text, ConfirmBox.Text, false) == 0)
         {
             LockerModule.Preferences.Password = LockerModule.HashPassword(NewBox.Text);

@@ -1,3 +1,6 @@
+using System;
+using System.Security.Cryptography;
+using System.Text;
 using Xunit;
 
 public class PasswordTests : WindowTest
@@ -12,6 +15,14 @@ public class PasswordTests : WindowTest
         AppForms.FormHolder.MainForm.Dispose();
         lockForm.Dispose();
         return signedIn;
+    }
+
+    private static string BareDigest(string password)
+    {
+        using (SHA512 sha = SHA512.Create())
+        {
+            return Convert.ToBase64String(sha.ComputeHash(Encoding.UTF8.GetBytes(password)));
+        }
     }
 
     [Fact]
@@ -33,6 +44,11 @@ public class PasswordTests : WindowTest
 
         Assert.True(SignsIn("open sesame"));
         Assert.False(SignsIn("open sesame "));
+
+        LockerModule.Preferences.Password = BareDigest("open sesame");
+        Assert.True(SignsIn("open sesame"));
+        Assert.NotEqual(BareDigest("open sesame"), LockerModule.Preferences.Password);
+        Assert.True(SignsIn("open sesame"));
     }
 
     [Fact]
@@ -48,6 +64,7 @@ public class PasswordTests : WindowTest
         Assert.True(start.IsDisposed);
         Assert.True(AppForms.FormHolder.MainForm.Visible);
         Assert.False(LockerModule.Preferences.first);
+        Assert.NotEqual(BareDigest("first one"), LockerModule.Preferences.Password);
         AppForms.FormHolder.MainForm.Dispose();
         Assert.True(SignsIn("first one"));
     }
