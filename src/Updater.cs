@@ -17,7 +17,11 @@ internal static class Updater
     {
         try
         {
-            string version = new WebClient().DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
+            string version;
+            using (WebClient checker = new WebClient())
+            {
+                version = checker.DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
+            }
             if (Operators.CompareString(Application.ProductVersion, version, false) != 0)
             {
                 Interaction.MsgBox(StringDecoder.Decode("kWZMZ\u001FVL\u001F^\u001FQZH\u001FIZMLVPQ\u001E\u001F{P\u001FQPK\u001FYPMXZK\u001FKP\u001FJQSP\\T\u001F^SS\u001FYVSZL\u001F^Q[\u001FSP\\T\u001F^X^VQ\u001FHVKW\u001FKWZ\u001FQZH\u001FIZMLVPQ\u001E"), MsgBoxStyle.Information, null);

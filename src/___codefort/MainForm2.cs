@@ -525,8 +525,9 @@ namespace ___codefort {
         private void UpdateButton_Click(object o, System.EventArgs s) {
             string list = null;
             try {
-                System.Net.WebClient checker = new System.Net.WebClient();
-                list = checker.DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
+                using (System.Net.WebClient checker = new System.Net.WebClient()) {
+                    list = checker.DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
+                }
                 if ((Operators.CompareString(System.Windows.Forms.Application.ProductVersion, list, false) == 0)) {
                     if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("ZQ"), false) == 0)) {
                         Interaction.MsgBox(StringDecoder.Decode("fPJ\u001FW^IZ\u001FKWZ\u001FS^KZLK\u001FIZMLVPQ\u001E"), MsgBoxStyle.Information, null);
