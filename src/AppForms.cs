@@ -1,5 +1,5 @@
 using System.Windows.Forms;
-using ___codefort;
+using The_Padlock;
 
 /// <summary>Holds one instance of each window, made anew (with the saved language's captions) when absent or disposed.</summary>
 internal static class AppForms

@@ -13,7 +13,7 @@ Module changelanguage
         Dim Form1 As MainForm = AppForms.FormHolder.MainForm
         Dim login As LockForm = AppForms.FormHolder.LockForm
         Dim pass As StartForm = AppForms.FormHolder.StartForm
-        Dim settings As ___codefort.MainForm2 = AppForms.FormHolder.MainForm2
+        Dim settings As MainForm2 = AppForms.FormHolder.MainForm2
         Dim changepassword As PasswordChangeForm = AppForms.FormHolder.PasswordChangeForm
         ' The codes are compared as exact strings. German is stored as "ger", not "de", so any
         ' code written to lan must use that spelling. A value that matches no branch, including an

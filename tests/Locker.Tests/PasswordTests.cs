@@ -91,7 +91,7 @@ public class PasswordTests : WindowTest
     public void ChangePasswordFromTheSettingsWindowLetsOnlyTheNewOneSignIn()
     {
         LockerModule.Preferences.Password = LockerModule.HashPassword("old");
-        ___codefort.MainForm2 settings = AppForms.FormHolder.MainForm2;
+        The_Padlock.MainForm2 settings = AppForms.FormHolder.MainForm2;
         settings.Show();
         settings.AboutButton.PerformClick();
         PasswordChangeForm change = AppForms.FormHolder.PasswordChangeForm;

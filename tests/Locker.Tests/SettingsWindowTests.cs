@@ -12,7 +12,7 @@ public class SettingsWindowTests : WindowTest
     {
         LockerModule.Preferences.HideOnStart = true;
         LockerModule.Preferences.LockOnIdle = false;
-        ___codefort.MainForm2 settings = AppForms.FormHolder.MainForm2;
+        The_Padlock.MainForm2 settings = AppForms.FormHolder.MainForm2;
         settings.Show();
         Assert.True(settings.HideCheckBox.Checked);
         Assert.False(settings.IdleCheckBox.Checked);

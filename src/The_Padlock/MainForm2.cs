@@ -1,4 +1,4 @@
-namespace ___codefort {
+namespace The_Padlock {
     using System;
     using System.ComponentModel;
     using System.Diagnostics;
