@@ -249,13 +249,13 @@ namespace The_Padlock {
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.EventHandler inn = new System.EventHandler(this.LanguageComboBox_SelectedIndexChanged);
+                System.EventHandler handler = new System.EventHandler(this.LanguageComboBox_SelectedIndexChanged);
                 if ((this._LanguageComboBox != null)) {
-                    this._LanguageComboBox.SelectedIndexChanged -= inn;
+                    this._LanguageComboBox.SelectedIndexChanged -= handler;
                 }
                 this._LanguageComboBox = value;
                 if ((this._LanguageComboBox != null)) {
-                    this._LanguageComboBox.SelectedIndexChanged += inn;
+                    this._LanguageComboBox.SelectedIndexChanged += handler;
                 }
             }
         }
@@ -266,13 +266,13 @@ namespace The_Padlock {
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.EventHandler inn = new System.EventHandler(this.HideCheckBox_CheckedChanged);
+                System.EventHandler handler = new System.EventHandler(this.HideCheckBox_CheckedChanged);
                 if ((this._HideCheckBox != null)) {
-                    this._HideCheckBox.CheckedChanged -= inn;
+                    this._HideCheckBox.CheckedChanged -= handler;
                 }
                 this._HideCheckBox = value;
                 if ((this._HideCheckBox != null)) {
-                    this._HideCheckBox.CheckedChanged += inn;
+                    this._HideCheckBox.CheckedChanged += handler;
                 }
             }
         }
@@ -293,13 +293,13 @@ namespace The_Padlock {
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.EventHandler inn = new System.EventHandler(this.UpdateButton_Click);
+                System.EventHandler handler = new System.EventHandler(this.UpdateButton_Click);
                 if ((this._UpdateButton != null)) {
-                    this._UpdateButton.Click -= inn;
+                    this._UpdateButton.Click -= handler;
                 }
                 this._UpdateButton = value;
                 if ((this._UpdateButton != null)) {
-                    this._UpdateButton.Click += inn;
+                    this._UpdateButton.Click += handler;
                 }
             }
         }
@@ -310,13 +310,13 @@ namespace The_Padlock {
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.EventHandler inn = new System.EventHandler(this.IdleCheckBox_CheckedChanged);
+                System.EventHandler handler = new System.EventHandler(this.IdleCheckBox_CheckedChanged);
                 if ((this._IdleCheckBox != null)) {
-                    this._IdleCheckBox.CheckedChanged -= inn;
+                    this._IdleCheckBox.CheckedChanged -= handler;
                 }
                 this._IdleCheckBox = value;
                 if ((this._IdleCheckBox != null)) {
-                    this._IdleCheckBox.CheckedChanged += inn;
+                    this._IdleCheckBox.CheckedChanged += handler;
                 }
             }
         }
@@ -327,19 +327,19 @@ namespace The_Padlock {
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.Windows.Forms.MouseEventHandler mouseEventHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseDown);
-                System.Windows.Forms.MouseEventHandler mouseEventHandler1 = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseUp);
-                System.Windows.Forms.MouseEventHandler mouseEventHandler2 = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseMove);
+                System.Windows.Forms.MouseEventHandler mouseDownHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseDown);
+                System.Windows.Forms.MouseEventHandler mouseUpHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseUp);
+                System.Windows.Forms.MouseEventHandler mouseMoveHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseMove);
                 if ((this._MenuPanel != null)) {
-                    this._MenuPanel.MouseDown -= mouseEventHandler;
-                    this._MenuPanel.MouseUp -= mouseEventHandler1;
-                    this._MenuPanel.MouseMove -= mouseEventHandler2;
+                    this._MenuPanel.MouseDown -= mouseDownHandler;
+                    this._MenuPanel.MouseUp -= mouseUpHandler;
+                    this._MenuPanel.MouseMove -= mouseMoveHandler;
                 }
                 this._MenuPanel = value;
                 if ((this._MenuPanel != null)) {
-                    this._MenuPanel.MouseDown += mouseEventHandler;
-                    this._MenuPanel.MouseUp += mouseEventHandler1;
-                    this._MenuPanel.MouseMove += mouseEventHandler2;
+                    this._MenuPanel.MouseDown += mouseDownHandler;
+                    this._MenuPanel.MouseUp += mouseUpHandler;
+                    this._MenuPanel.MouseMove += mouseMoveHandler;
                 }
             }
         }
@@ -360,13 +360,13 @@ namespace The_Padlock {
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.EventHandler inn = new System.EventHandler(this.CloseButton_Click);
+                System.EventHandler handler = new System.EventHandler(this.CloseButton_Click);
                 if ((this._CloseButton != null)) {
-                    this._CloseButton.Click -= inn;
+                    this._CloseButton.Click -= handler;
                 }
                 this._CloseButton = value;
                 if ((this._CloseButton != null)) {
-                    this._CloseButton.Click += inn;
+                    this._CloseButton.Click += handler;
                 }
             }
         }
@@ -387,41 +387,40 @@ namespace The_Padlock {
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.EventHandler inn = new System.EventHandler(this.AboutButton_Click);
+                System.EventHandler handler = new System.EventHandler(this.AboutButton_Click);
                 if ((this._AboutButton != null)) {
-                    this._AboutButton.Click -= inn;
+                    this._AboutButton.Click -= handler;
                 }
                 this._AboutButton = value;
                 if ((this._AboutButton != null)) {
-                    this._AboutButton.Click += inn;
+                    this._AboutButton.Click += handler;
                 }
             }
         }
 
-        // Event Content
-        private void MenuPanel_MouseDown(object o, System.Windows.Forms.MouseEventArgs s) {
+        private void MenuPanel_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e) {
             this._dragging = true;
             this._offsetX = (System.Windows.Forms.Cursor.Position.X - this.Left);
             this._offsetY = (System.Windows.Forms.Cursor.Position.Y - this.Top);
         }
 
-        private void MenuPanel_MouseMove(object o, System.Windows.Forms.MouseEventArgs s) {
+        private void MenuPanel_MouseMove(object sender, System.Windows.Forms.MouseEventArgs e) {
             if (this._dragging) {
                 this.Top = (System.Windows.Forms.Cursor.Position.Y - this._offsetY);
                 this.Left = (System.Windows.Forms.Cursor.Position.X - this._offsetX);
             }
         }
 
-        private void MenuPanel_MouseUp(object o, System.Windows.Forms.MouseEventArgs s) {
+        private void MenuPanel_MouseUp(object sender, System.Windows.Forms.MouseEventArgs e) {
             this._dragging = false;
         }
 
-        private void MainForm2_FormClosing(object o, System.Windows.Forms.FormClosingEventArgs s) {
+        private void MainForm2_FormClosing(object sender, System.Windows.Forms.FormClosingEventArgs e) {
             AppForms.FormHolder.MainForm.StateLabel.Text = StringDecoder.Decode("\u000E");
             AppForms.FormHolder.MainForm.IdleTimer.Stop();
         }
 
-        private void MainForm2_Load(object o, System.EventArgs s) {
+        private void MainForm2_Load(object sender, System.EventArgs e) {
             if (LockerModule.Preferences.HideOnStart) {
                 this.HideCheckBox.Checked = true;
             }
@@ -468,7 +467,7 @@ namespace The_Padlock {
             }
         }
 
-        private void LanguageComboBox_SelectedIndexChanged(object o, System.EventArgs s) {
+        private void LanguageComboBox_SelectedIndexChanged(object sender, System.EventArgs e) {
             if ((Operators.CompareString(this.LanguageComboBox.Text, StringDecoder.Decode(""), false) == 0)) {
                 LockerModule.Preferences.Language = StringDecoder.Decode("YM");
                 Updater.UpdateTexts();
@@ -511,7 +510,7 @@ namespace The_Padlock {
             }
         }
 
-        private void HideCheckBox_CheckedChanged(object o, System.EventArgs s) {
+        private void HideCheckBox_CheckedChanged(object sender, System.EventArgs e) {
             if (this.HideCheckBox.Checked) {
                 LockerModule.Preferences.HideOnStart = true;
             }
@@ -522,13 +521,13 @@ namespace The_Padlock {
             }
         }
         
-        private void UpdateButton_Click(object o, System.EventArgs s) {
-            string list = null;
+        private void UpdateButton_Click(object sender, System.EventArgs e) {
+            string version = null;
             try {
                 using (System.Net.WebClient checker = new System.Net.WebClient()) {
-                    list = checker.DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
+                    version = checker.DownloadString(StringDecoder.Decode("WKKO\u0005\u0010\u0010HHH\u0011RFLZ\\JMVKFHVQ\u0011\\PR\u0010[PHQSP^[\u0010SP\\TI\u0011KGK"));
                 }
-                if ((Operators.CompareString(System.Windows.Forms.Application.ProductVersion, list, false) == 0)) {
+                if ((Operators.CompareString(System.Windows.Forms.Application.ProductVersion, version, false) == 0)) {
                     if ((Operators.CompareString(LockerModule.Preferences.Language, StringDecoder.Decode("ZQ"), false) == 0)) {
                         Interaction.MsgBox(StringDecoder.Decode("fPJ\u001FW^IZ\u001FKWZ\u001FS^KZLK\u001FIZMLVPQ\u001E"), MsgBoxStyle.Information, null);
                     }
@@ -571,7 +570,7 @@ namespace The_Padlock {
             }
         }
 
-        private void IdleCheckBox_CheckedChanged(object o, System.EventArgs s) {
+        private void IdleCheckBox_CheckedChanged(object sender, System.EventArgs e) {
             if (this.IdleCheckBox.Checked) {
                 LockerModule.Preferences.LockOnIdle = true;
             }
@@ -583,11 +582,11 @@ namespace The_Padlock {
             }
         }
         
-        private void CloseButton_Click(object o, System.EventArgs s) {
+        private void CloseButton_Click(object sender, System.EventArgs e) {
             this.Close();
         }
 
-        private void AboutButton_Click(object o, System.EventArgs s) {
+        private void AboutButton_Click(object sender, System.EventArgs e) {
             AppForms.FormHolder.PasswordChangeForm.Show();
         }
     }
