@@ -46,8 +46,8 @@ Module changelanguage
             settings.HideCheckBox.Text = "Ocultar ficheiros/pastas"
             settings.IdleCheckBox.Text = "Fechar programa quando inativo"
             settings.UpdateButton.Text = "Procurar atualizações"
-            settings.AboutButton.Text = "Mudar Palavra-passe"
-            settings.SubtitleLabel.Text = "Idioma"
+            settings.ChangePasswordButton.Text = "Mudar Palavra-passe"
+            settings.LanguageLabel.Text = "Idioma"
         ElseIf My.Settings.Language = "en" Then
             Form1.Label1.Text = "Drag and drop the folder/file to the area above"
             Form1.Button2.Text = "Unlock selected item"
@@ -65,7 +65,7 @@ Module changelanguage
             ' The order of assignments inside a branch does not matter, because each line sets an
             ' independent property. The branches list the controls in slightly different orders.
             settings.Text = "Settings"
-            settings.AboutButton.Text = "Change password"
+            settings.ChangePasswordButton.Text = "Change password"
             changepassword.Label2.Text = "Current password"
             changepassword.Label1.Text = "Create new password"
             changepassword.Label3.Text = "New password"
@@ -74,7 +74,7 @@ Module changelanguage
             settings.HideCheckBox.Text = "Hide files/folders"
             settings.IdleCheckBox.Text = "Close program when idle"
             settings.UpdateButton.Text = "Check for updates"
-            settings.SubtitleLabel.Text = "Language"
+            settings.LanguageLabel.Text = "Language"
         ElseIf My.Settings.Language = "fr" Then
             Form1.Label1.Text = "Faites glisser le fichier / dossier ici"
             Form1.Button2.Text = "Déverrouiller l'objet sélectionné"
@@ -90,7 +90,7 @@ Module changelanguage
             pass.Label3.Text = "Confirmation mot de passe"
             pass.Button3.Text = "changer de langue"
             settings.Text = "Options"
-            settings.AboutButton.Text = "Changer le mot de passe"
+            settings.ChangePasswordButton.Text = "Changer le mot de passe"
             changepassword.Label2.Text = "Mot de passe actuel"
             changepassword.Label1.Text = "Créer nouveau mot de passe"
             changepassword.Label3.Text = "Nouveau mot de passe"
@@ -99,7 +99,7 @@ Module changelanguage
             settings.HideCheckBox.Text = "Masquer les fichiers / dossiers"
             settings.IdleCheckBox.Text = "Fermer le programme en cas d'inactivité"
             settings.UpdateButton.Text = "Vérifiez les mises à jour"
-            settings.SubtitleLabel.Text = "Langue"
+            settings.LanguageLabel.Text = "Langue"
         ElseIf My.Settings.Language = "es" Then
             Form1.Label1.Text = "Arrastre el archivo / carpeta aquí"
             Form1.Button2.Text = "Desbloquear el objeto seleccionado"
@@ -115,7 +115,7 @@ Module changelanguage
             pass.Label3.Text = "Contraseña de confirmación"
             pass.Button3.Text = "Cambiar el idioma"
             settings.Text = "Opciones"
-            settings.AboutButton.Text = "Cambiar la contraseña"
+            settings.ChangePasswordButton.Text = "Cambiar la contraseña"
             changepassword.Label2.Text = "Contraseña actual"
             changepassword.Label1.Text = "Crear una nueva contraseña"
             changepassword.Label3.Text = "Nueva contraseña"
@@ -124,7 +124,7 @@ Module changelanguage
             settings.HideCheckBox.Text = "Ocultar archivos / carpetas"
             settings.IdleCheckBox.Text = "Cierre el programa cuando está inactivo"
             settings.UpdateButton.Text = "Buscar actualizaciones"
-            settings.SubtitleLabel.Text = "Idioma"
+            settings.LanguageLabel.Text = "Idioma"
         ElseIf My.Settings.Language = "it" Then
             Form1.Label1.Text = "Trascinare file / cartella qui"
             Form1.Button2.Text = "Sblocca oggetto selezionato"
@@ -140,7 +140,7 @@ Module changelanguage
             pass.Label3.Text = "Conferma password"
             pass.Button3.Text = "Cambia la lingua"
             settings.Text = "Opzioni"
-            settings.AboutButton.Text = "Modifica della password"
+            settings.ChangePasswordButton.Text = "Modifica della password"
             changepassword.Label2.Text = "Password attuale"
             changepassword.Label1.Text = "Crea nuova password"
             changepassword.Label3.Text = "Nuova password"
@@ -149,7 +149,7 @@ Module changelanguage
             settings.HideCheckBox.Text = "Nascondi file / cartelle"
             settings.IdleCheckBox.Text = "Chiudere programma quando inattivo"
             settings.UpdateButton.Text = "Controlla aggiornamenti"
-            settings.SubtitleLabel.Text = "Lingua"
+            settings.LanguageLabel.Text = "Lingua"
         ElseIf My.Settings.Language = "ger" Then
             ' The German branch is the last one checked. A new language needs its own ElseIf with
             ' the full set of 24 assignments, or its controls keep the previous language's text.
@@ -167,7 +167,7 @@ Module changelanguage
             pass.Label3.Text = "Passwort bestätigen"
             pass.Button3.Text = "Sprache ändern"
             settings.Text = "Optionen"
-            settings.AboutButton.Text = "Kennwort ändern"
+            settings.ChangePasswordButton.Text = "Kennwort ändern"
             changepassword.Label2.Text = "Aktuelles Passwort"
             changepassword.Label1.Text = "Machen neues Passwort"
             changepassword.Label3.Text = "Neues Passwort"
@@ -176,7 +176,7 @@ Module changelanguage
             settings.HideCheckBox.Text = "Verstecken von Dateien / Ordnern"
             settings.IdleCheckBox.Text = "Programm schließen, wenn inaktiv"
             settings.UpdateButton.Text = "Nach Updates suchen"
-            settings.SubtitleLabel.Text = "Sprache"
+            settings.LanguageLabel.Text = "Sprache"
         End If
     End Sub
 End Module

@@ -19,8 +19,8 @@ namespace The_Padlock {
         [AccessedThroughProperty("HideCheckBox")]
         private System.Windows.Forms.CheckBox _HideCheckBox;
         
-        [AccessedThroughProperty("SubtitleLabel")]
-        private System.Windows.Forms.Label _SubtitleLabel;
+        [AccessedThroughProperty("LanguageLabel")]
+        private System.Windows.Forms.Label _LanguageLabel;
         
         [AccessedThroughProperty("UpdateButton")]
         private System.Windows.Forms.Button _UpdateButton;
@@ -28,8 +28,8 @@ namespace The_Padlock {
         [AccessedThroughProperty("IdleCheckBox")]
         private System.Windows.Forms.CheckBox _IdleCheckBox;
         
-        [AccessedThroughProperty("MenuPanel")]
-        private System.Windows.Forms.Panel _MenuPanel;
+        [AccessedThroughProperty("TitleBarPanel")]
+        private System.Windows.Forms.Panel _TitleBarPanel;
         
         [AccessedThroughProperty("LogoPictureBox")]
         private System.Windows.Forms.PictureBox _LogoPictureBox;
@@ -40,8 +40,8 @@ namespace The_Padlock {
         [AccessedThroughProperty("AppTitleLabel")]
         private System.Windows.Forms.Label _AppTitleLabel;
         
-        [AccessedThroughProperty("AboutButton")]
-        private System.Windows.Forms.Button _AboutButton;
+        [AccessedThroughProperty("ChangePasswordButton")]
+        private System.Windows.Forms.Button _ChangePasswordButton;
         
         private bool _dragging;
 
@@ -72,15 +72,15 @@ namespace The_Padlock {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(MainForm2));
             this.IdleCheckBox = new System.Windows.Forms.CheckBox();
             this.UpdateButton = new System.Windows.Forms.Button();
-            this.SubtitleLabel = new System.Windows.Forms.Label();
+            this.LanguageLabel = new System.Windows.Forms.Label();
             this.HideCheckBox = new System.Windows.Forms.CheckBox();
             this.LanguageComboBox = new System.Windows.Forms.ComboBox();
-            this.MenuPanel = new System.Windows.Forms.Panel();
+            this.TitleBarPanel = new System.Windows.Forms.Panel();
             this.LogoPictureBox = new System.Windows.Forms.PictureBox();
             this.CloseButton = new System.Windows.Forms.Button();
             this.AppTitleLabel = new System.Windows.Forms.Label();
-            this.AboutButton = new System.Windows.Forms.Button();
-            this.MenuPanel.SuspendLayout();
+            this.ChangePasswordButton = new System.Windows.Forms.Button();
+            this.TitleBarPanel.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.LogoPictureBox)).BeginInit();
             this.SuspendLayout();
             // 
@@ -112,17 +112,17 @@ namespace The_Padlock {
             this.UpdateButton.Text = StringDecoder.Decode("|WZ\\T\u001FYPM\u001FjO[^KZL");
             this.UpdateButton.UseVisualStyleBackColor = false;
             // 
-            // SubtitleLabel
+            // LanguageLabel
             // 
-            this.SubtitleLabel.AutoSize = true;
-            this.SubtitleLabel.BackColor = System.Drawing.Color.Transparent;
-            this.SubtitleLabel.Font = new System.Drawing.Font(StringDecoder.Decode("rV\\MPLPYK\u001Fl^QL\u001FlZMVY"), 14.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
-            this.SubtitleLabel.ForeColor = System.Drawing.Color.WhiteSmoke;
-            this.SubtitleLabel.Location = new System.Drawing.Point(95, 55);
-            this.SubtitleLabel.Name = StringDecoder.Decode("s^]ZS\n");
-            this.SubtitleLabel.Size = new System.Drawing.Size(95, 24);
-            this.SubtitleLabel.TabIndex = 6;
-            this.SubtitleLabel.Text = StringDecoder.Decode("s^QXJ^XZ");
+            this.LanguageLabel.AutoSize = true;
+            this.LanguageLabel.BackColor = System.Drawing.Color.Transparent;
+            this.LanguageLabel.Font = new System.Drawing.Font(StringDecoder.Decode("rV\\MPLPYK\u001Fl^QL\u001FlZMVY"), 14.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+            this.LanguageLabel.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.LanguageLabel.Location = new System.Drawing.Point(95, 55);
+            this.LanguageLabel.Name = StringDecoder.Decode("s^]ZS\n");
+            this.LanguageLabel.Size = new System.Drawing.Size(95, 24);
+            this.LanguageLabel.TabIndex = 6;
+            this.LanguageLabel.Text = StringDecoder.Decode("s^QXJ^XZ");
             // 
             // HideCheckBox
             // 
@@ -152,17 +152,17 @@ namespace The_Padlock {
             this.LanguageComboBox.Size = new System.Drawing.Size(268, 21);
             this.LanguageComboBox.TabIndex = 1;
             // 
-            // MenuPanel
+            // TitleBarPanel
             // 
-            this.MenuPanel.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(52)))), ((int)(((byte)(52)))), ((int)(((byte)(52)))));
-            this.MenuPanel.Controls.Add(this.LogoPictureBox);
-            this.MenuPanel.Controls.Add(this.CloseButton);
-            this.MenuPanel.Controls.Add(this.AppTitleLabel);
-            this.MenuPanel.Dock = System.Windows.Forms.DockStyle.Top;
-            this.MenuPanel.Location = new System.Drawing.Point(0, 0);
-            this.MenuPanel.Name = StringDecoder.Decode("yPMRrZQJ");
-            this.MenuPanel.Size = new System.Drawing.Size(292, 52);
-            this.MenuPanel.TabIndex = 31;
+            this.TitleBarPanel.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(52)))), ((int)(((byte)(52)))), ((int)(((byte)(52)))));
+            this.TitleBarPanel.Controls.Add(this.LogoPictureBox);
+            this.TitleBarPanel.Controls.Add(this.CloseButton);
+            this.TitleBarPanel.Controls.Add(this.AppTitleLabel);
+            this.TitleBarPanel.Dock = System.Windows.Forms.DockStyle.Top;
+            this.TitleBarPanel.Location = new System.Drawing.Point(0, 0);
+            this.TitleBarPanel.Name = StringDecoder.Decode("yPMRrZQJ");
+            this.TitleBarPanel.Size = new System.Drawing.Size(292, 52);
+            this.TitleBarPanel.TabIndex = 31;
             // 
             // LogoPictureBox
             // 
@@ -200,20 +200,20 @@ namespace The_Padlock {
             this.AppTitleLabel.TabIndex = 2;
             this.AppTitleLabel.Text = StringDecoder.Decode("kWZ\u001Fo^[SP\\T");
             // 
-            // AboutButton
+            // ChangePasswordButton
             // 
-            this.AboutButton.BackColor = System.Drawing.Color.Transparent;
-            this.AboutButton.FlatAppearance.BorderColor = System.Drawing.Color.WhiteSmoke;
-            this.AboutButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.Black;
-            this.AboutButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Gray;
-            this.AboutButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
-            this.AboutButton.ForeColor = System.Drawing.Color.WhiteSmoke;
-            this.AboutButton.Location = new System.Drawing.Point(12, 213);
-            this.AboutButton.Name = StringDecoder.Decode("}JKKPQ\r");
-            this.AboutButton.Size = new System.Drawing.Size(268, 23);
-            this.AboutButton.TabIndex = 32;
-            this.AboutButton.Text = StringDecoder.Decode("|W^QXZ\u001Fo^LLHPM[");
-            this.AboutButton.UseVisualStyleBackColor = false;
+            this.ChangePasswordButton.BackColor = System.Drawing.Color.Transparent;
+            this.ChangePasswordButton.FlatAppearance.BorderColor = System.Drawing.Color.WhiteSmoke;
+            this.ChangePasswordButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.Black;
+            this.ChangePasswordButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.Gray;
+            this.ChangePasswordButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
+            this.ChangePasswordButton.ForeColor = System.Drawing.Color.WhiteSmoke;
+            this.ChangePasswordButton.Location = new System.Drawing.Point(12, 213);
+            this.ChangePasswordButton.Name = StringDecoder.Decode("}JKKPQ\r");
+            this.ChangePasswordButton.Size = new System.Drawing.Size(268, 23);
+            this.ChangePasswordButton.TabIndex = 32;
+            this.ChangePasswordButton.Text = StringDecoder.Decode("|W^QXZ\u001Fo^LLHPM[");
+            this.ChangePasswordButton.UseVisualStyleBackColor = false;
             // 
             // MainForm2
             // 
@@ -221,12 +221,12 @@ namespace The_Padlock {
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
             this.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(41)))), ((int)(((byte)(41)))), ((int)(((byte)(41)))));
             this.ClientSize = new System.Drawing.Size(292, 280);
-            this.Controls.Add(this.AboutButton);
-            this.Controls.Add(this.SubtitleLabel);
+            this.Controls.Add(this.ChangePasswordButton);
+            this.Controls.Add(this.LanguageLabel);
             this.Controls.Add(this.IdleCheckBox);
             this.Controls.Add(this.LanguageComboBox);
             this.Controls.Add(this.UpdateButton);
-            this.Controls.Add(this.MenuPanel);
+            this.Controls.Add(this.TitleBarPanel);
             this.Controls.Add(this.HideCheckBox);
             this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
             this.Icon = ((System.Drawing.Icon)(resources.GetObject(StringDecoder.Decode("\u001BKWVL\u0011v\\PQ"))));
@@ -236,8 +236,8 @@ namespace The_Padlock {
             this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
             this.Text = StringDecoder.Decode("");
             this.TopMost = true;
-            this.MenuPanel.ResumeLayout(false);
-            this.MenuPanel.PerformLayout();
+            this.TitleBarPanel.ResumeLayout(false);
+            this.TitleBarPanel.PerformLayout();
             ((System.ComponentModel.ISupportInitialize)(this.LogoPictureBox)).EndInit();
             this.ResumeLayout(false);
             this.PerformLayout();
@@ -277,13 +277,13 @@ namespace The_Padlock {
             }
         }
 
-        internal System.Windows.Forms.Label SubtitleLabel {
+        internal System.Windows.Forms.Label LanguageLabel {
             get {
-                return this._SubtitleLabel;
+                return this._LanguageLabel;
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                this._SubtitleLabel = value;
+                this._LanguageLabel = value;
             }
         }
         
@@ -321,25 +321,25 @@ namespace The_Padlock {
             }
         }
         
-        internal System.Windows.Forms.Panel MenuPanel {
+        internal System.Windows.Forms.Panel TitleBarPanel {
             get {
-                return this._MenuPanel;
+                return this._TitleBarPanel;
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.Windows.Forms.MouseEventHandler mouseDownHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseDown);
-                System.Windows.Forms.MouseEventHandler mouseUpHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseUp);
-                System.Windows.Forms.MouseEventHandler mouseMoveHandler = new System.Windows.Forms.MouseEventHandler(this.MenuPanel_MouseMove);
-                if ((this._MenuPanel != null)) {
-                    this._MenuPanel.MouseDown -= mouseDownHandler;
-                    this._MenuPanel.MouseUp -= mouseUpHandler;
-                    this._MenuPanel.MouseMove -= mouseMoveHandler;
+                System.Windows.Forms.MouseEventHandler mouseDownHandler = new System.Windows.Forms.MouseEventHandler(this.TitleBarPanel_MouseDown);
+                System.Windows.Forms.MouseEventHandler mouseUpHandler = new System.Windows.Forms.MouseEventHandler(this.TitleBarPanel_MouseUp);
+                System.Windows.Forms.MouseEventHandler mouseMoveHandler = new System.Windows.Forms.MouseEventHandler(this.TitleBarPanel_MouseMove);
+                if ((this._TitleBarPanel != null)) {
+                    this._TitleBarPanel.MouseDown -= mouseDownHandler;
+                    this._TitleBarPanel.MouseUp -= mouseUpHandler;
+                    this._TitleBarPanel.MouseMove -= mouseMoveHandler;
                 }
-                this._MenuPanel = value;
-                if ((this._MenuPanel != null)) {
-                    this._MenuPanel.MouseDown += mouseDownHandler;
-                    this._MenuPanel.MouseUp += mouseUpHandler;
-                    this._MenuPanel.MouseMove += mouseMoveHandler;
+                this._TitleBarPanel = value;
+                if ((this._TitleBarPanel != null)) {
+                    this._TitleBarPanel.MouseDown += mouseDownHandler;
+                    this._TitleBarPanel.MouseUp += mouseUpHandler;
+                    this._TitleBarPanel.MouseMove += mouseMoveHandler;
                 }
             }
         }
@@ -381,37 +381,37 @@ namespace The_Padlock {
             }
         }
         
-        internal System.Windows.Forms.Button AboutButton {
+        internal System.Windows.Forms.Button ChangePasswordButton {
             get {
-                return this._AboutButton;
+                return this._ChangePasswordButton;
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set {
-                System.EventHandler handler = new System.EventHandler(this.AboutButton_Click);
-                if ((this._AboutButton != null)) {
-                    this._AboutButton.Click -= handler;
+                System.EventHandler handler = new System.EventHandler(this.ChangePasswordButton_Click);
+                if ((this._ChangePasswordButton != null)) {
+                    this._ChangePasswordButton.Click -= handler;
                 }
-                this._AboutButton = value;
-                if ((this._AboutButton != null)) {
-                    this._AboutButton.Click += handler;
+                this._ChangePasswordButton = value;
+                if ((this._ChangePasswordButton != null)) {
+                    this._ChangePasswordButton.Click += handler;
                 }
             }
         }
 
-        private void MenuPanel_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e) {
+        private void TitleBarPanel_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e) {
             this._dragging = true;
             this._offsetX = (System.Windows.Forms.Cursor.Position.X - this.Left);
             this._offsetY = (System.Windows.Forms.Cursor.Position.Y - this.Top);
         }
 
-        private void MenuPanel_MouseMove(object sender, System.Windows.Forms.MouseEventArgs e) {
+        private void TitleBarPanel_MouseMove(object sender, System.Windows.Forms.MouseEventArgs e) {
             if (this._dragging) {
                 this.Top = (System.Windows.Forms.Cursor.Position.Y - this._offsetY);
                 this.Left = (System.Windows.Forms.Cursor.Position.X - this._offsetX);
             }
         }
 
-        private void MenuPanel_MouseUp(object sender, System.Windows.Forms.MouseEventArgs e) {
+        private void TitleBarPanel_MouseUp(object sender, System.Windows.Forms.MouseEventArgs e) {
             this._dragging = false;
         }
 
@@ -586,7 +586,7 @@ namespace The_Padlock {
             this.Close();
         }
 
-        private void AboutButton_Click(object sender, System.EventArgs e) {
+        private void ChangePasswordButton_Click(object sender, System.EventArgs e) {
             AppForms.FormHolder.PasswordChangeForm.Show();
         }
     }

@@ -12,7 +12,7 @@ Public Class ChangelanguageTests
         Assert.Equal("Confirmar Palavra-passe", AppForms.FormHolder.StartForm.Label3.Text)
         Assert.Equal("Opções", AppForms.FormHolder.MainForm2.Text)
         Assert.Equal("Ocultar ficheiros/pastas", AppForms.FormHolder.MainForm2.HideCheckBox.Text)
-        Assert.Equal("Idioma", AppForms.FormHolder.MainForm2.SubtitleLabel.Text)
+        Assert.Equal("Idioma", AppForms.FormHolder.MainForm2.LanguageLabel.Text)
         Assert.Equal("Mudar", AppForms.FormHolder.PasswordChangeForm.Button3.Text)
 
         AppForms.FormHolder.MainForm2.Dispose()

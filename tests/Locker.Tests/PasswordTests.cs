@@ -93,7 +93,7 @@ public class PasswordTests : WindowTest
         LockerModule.Preferences.Password = LockerModule.HashPassword("old");
         The_Padlock.MainForm2 settings = AppForms.FormHolder.MainForm2;
         settings.Show();
-        settings.AboutButton.PerformClick();
+        settings.ChangePasswordButton.PerformClick();
         PasswordChangeForm change = AppForms.FormHolder.PasswordChangeForm;
         Assert.True(change.Visible);
         change.CurrentBox.Text = "old";
