@@ -154,7 +154,7 @@ namespace The_Padlock {
             // 
             // TitleBarPanel
             // 
-            this.TitleBarPanel.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(52)))), ((int)(((byte)(52)))), ((int)(((byte)(52)))));
+            this.TitleBarPanel.BackColor = System.Drawing.Color.FromArgb(52, 52, 52);
             this.TitleBarPanel.Controls.Add(this.LogoPictureBox);
             this.TitleBarPanel.Controls.Add(this.CloseButton);
             this.TitleBarPanel.Controls.Add(this.AppTitleLabel);
@@ -219,7 +219,7 @@ namespace The_Padlock {
             // 
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(41)))), ((int)(((byte)(41)))), ((int)(((byte)(41)))));
+            this.BackColor = System.Drawing.Color.FromArgb(41, 41, 41);
             this.ClientSize = new System.Drawing.Size(292, 280);
             this.Controls.Add(this.ChangePasswordButton);
             this.Controls.Add(this.LanguageLabel);
@@ -563,10 +563,7 @@ namespace The_Padlock {
                 }
             }
             catch (System.Exception ex) {
-                ProjectData.SetProjectError(ex);
-                System.Exception exception = ex;
-                Interaction.MsgBox(exception.Message, MsgBoxStyle.Critical, null);
-                ProjectData.ClearProjectError();
+                Interaction.MsgBox(ex.Message, MsgBoxStyle.Critical, null);
             }
         }
 
