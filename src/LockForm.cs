@@ -42,7 +42,7 @@ public sealed class LockForm : Form
         PasswordBox = new System.Windows.Forms.TextBox();
         this.SuspendLayout();
         //
-        // Button1
+        // ExitButton
         //
         ExitButton.BackColor = System.Drawing.Color.Transparent;
         ExitButton.FlatAppearance.BorderColor = System.Drawing.Color.WhiteSmoke;
@@ -57,7 +57,7 @@ public sealed class LockForm : Form
         ExitButton.Text = StringDecoder.Decode("|^Q\\ZS");
         ExitButton.UseVisualStyleBackColor = false;
         //
-        // Button2
+        // UnlockButton
         //
         UnlockButton.BackColor = System.Drawing.Color.Transparent;
         UnlockButton.FlatAppearance.BorderColor = System.Drawing.Color.WhiteSmoke;
@@ -72,7 +72,7 @@ public sealed class LockForm : Form
         UnlockButton.Text = StringDecoder.Decode("sPXVQ");
         UnlockButton.UseVisualStyleBackColor = false;
         //
-        // Label1
+        // PromptLabel
         //
         PromptLabel.AutoSize = true;
         PromptLabel.BackColor = System.Drawing.Color.Transparent;
@@ -84,7 +84,7 @@ public sealed class LockForm : Form
         PromptLabel.TabIndex = 2;
         PromptLabel.Text = StringDecoder.Decode("o^LLHPM[\u0005");
         //
-        // TextBox1
+        // PasswordBox
         //
         PasswordBox.Location = new System.Drawing.Point(12, 32);
         PasswordBox.MaxLength = 50;
@@ -191,13 +191,13 @@ public sealed class LockForm : Form
     private void UnlockButton_Click(object sender, EventArgs e)
     {
         byte[] data;
-        UTF8Encoding t = new UTF8Encoding();
-        string h;
+        UTF8Encoding encoding = new UTF8Encoding();
+        string hash;
         SHA512CryptoServiceProvider sha = new SHA512CryptoServiceProvider();
-        data = sha.ComputeHash(t.GetBytes(PasswordBox.Text));
-        h = Convert.ToBase64String(data);
+        data = sha.ComputeHash(encoding.GetBytes(PasswordBox.Text));
+        hash = Convert.ToBase64String(data);
         // A password stored by an earlier version as a bare SHA-512 digest is stored again, salted and stretched.
-        if (Operators.CompareString(h, LockerModule.Preferences.Password, false) == 0)
+        if (Operators.CompareString(hash, LockerModule.Preferences.Password, false) == 0)
         {
             LockerModule.Preferences.Password = LockerModule.HashPassword(PasswordBox.Text);
         }
