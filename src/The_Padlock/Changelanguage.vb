@@ -7,7 +7,7 @@ Module changelanguage
     ''' <summary>
     ''' Applies the saved language code in My.Settings.Language to the fixed captions of five windows.
     ''' Only Text properties change, so control sizes and positions stay as the designer left them.
-    ''' Calling it again after lan changes re-labels the windows in place.
+    ''' Calling it again after Language changes re-labels the windows in place.
     ''' </summary>
     Sub changelang()
         Dim Form1 As MainForm = AppForms.FormHolder.MainForm
@@ -16,7 +16,7 @@ Module changelanguage
         Dim settings As MainForm2 = AppForms.FormHolder.MainForm2
         Dim changepassword As PasswordChangeForm = AppForms.FormHolder.PasswordChangeForm
         ' The codes are compared as exact strings. German is stored as "ger", not "de", so any
-        ' code written to lan must use that spelling. A value that matches no branch, including an
+        ' code written to Language must use that spelling. A value that matches no branch, including an
         ' empty one, changes nothing, and every caption keeps whatever text it last had.
         If My.Settings.Language = "pt" Then
             ' Each branch sets the same 24 captions. A control added to or left out of one branch
@@ -41,7 +41,7 @@ Module changelanguage
             changepassword.Label3.Text = "Nova palavra-passe"
             changepassword.Label4.Text = "Confirmar palavra-passe"
             changepassword.Button3.Text = "Mudar"
-            ' CheckBox1 and CheckBox2 only get their captions here. Their checked state is not
+            ' HideCheckBox and IdleCheckBox only get their captions here. Their checked state is not
             ' touched by a language change.
             settings.HideCheckBox.Text = "Ocultar ficheiros/pastas"
             settings.IdleCheckBox.Text = "Fechar programa quando inativo"
